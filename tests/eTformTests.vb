@@ -1,7 +1,5 @@
-Imports System.Collections.Generic
 Imports System.Data
 Imports System.IO
-Imports System.Linq
 Imports System.Windows.Forms
 Imports Set_Server_info
 Imports Xunit
