@@ -149,12 +149,18 @@ Public Class eTformTests
     Public Sub Open_RestoresAMinimizedWindow()
         Dim form = Opened("Stopped")
         form.WindowState = FormWindowState.Minimized
-        Application.DoEvents()
+        Assert.Equal(FormWindowState.Minimized, Settled(form, FormWindowState.Minimized))
         form.Open.PerformClick()
-        For i = 1 To 20
+        Assert.Equal(FormWindowState.Normal, Settled(form, FormWindowState.Normal))
+    End Sub
+
+    ' The window manager changes the state a while after it is asked: waits up to five seconds for it.
+    Private Shared Function Settled(ByVal form As Form, ByVal state As FormWindowState) As FormWindowState
+        For i = 1 To 100
             Application.DoEvents()
+            If form.WindowState = state Then Exit For
             Threading.Thread.Sleep(50)
         Next
-        Assert.Equal(FormWindowState.Normal, form.WindowState)
-    End Sub
+        Return form.WindowState
+    End Function
 End Class
