@@ -58,7 +58,7 @@ Public Class eTform
     End Sub
     Private Function IsValid() As Boolean
         Dim bValid As Boolean = True
-        ErrorProvider1.Dispose()
+        ErrorProvider1.Clear()
         If (Trim(txtlocation.Text) = "") Then
             ErrorProvider1.SetError(txtlocation, "Please provide the valid location.")
             txtlocation.Focus()
@@ -84,10 +84,10 @@ Public Class eTform
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         DataFiledlg.Filter = "xml files (*.xml)|*.xml"
-        DataFiledlg.ShowDialog()
-        ' The dialog result is not checked, so after Cancel the box takes whatever FileName
-        ' already held.
-        txtlocation.Text = DataFiledlg.FileName.ToString()
+        ' After Cancel the box keeps what it held.
+        If DataFiledlg.ShowDialog() = DialogResult.OK Then
+            txtlocation.Text = DataFiledlg.FileName.ToString()
+        End If
     End Sub
 
 #Region "Start/stop Service"
@@ -100,7 +100,7 @@ Public Class eTform
             eTServicecontrol = New ServiceController("eTrax Customer Import XML Service")
 
             ' Allocate the NotifyIcon control (creates the icon in the SysTray)
-            eTNotifyIcon = New NotifyIcon()
+            eTNotifyIcon = New NotifyIcon(components)
             ' Set control's properties
             eTNotifyIcon.Visible = False
             eTContextMenu = New ContextMenu()
@@ -124,22 +124,27 @@ Public Class eTform
 
     Private Sub MenuItem2_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         '   Stop the service
-        If (eTServicecontrol.Status = ServiceControllerStatus.Running) Then
-            If eTServicecontrol.CanStop Then
-                ' Stop is not awaited, so after Refresh the status may still be StopPending.
-                eTServicecontrol.Stop()
-                eTServicecontrol.Refresh()
-                MenuItem2.Checked = True
-                Start.Checked = False
-            Else
-                Return
+        Try
+            If (eTServicecontrol.Status = ServiceControllerStatus.Running) Then
+                If eTServicecontrol.CanStop Then
+                    ' Stop is not awaited, so after Refresh the status may still be StopPending.
+                    eTServicecontrol.Stop()
+                    eTServicecontrol.Refresh()
+                    MenuItem2.Checked = True
+                    Start.Checked = False
+                Else
+                    Return
+                End If
             End If
-        End If
+        Catch ex As Exception
+            ' A failure, such as no rights to stop it, shows its message and leaves the checks.
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
     Private Sub Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Start.Click
-        ' Start runs only from Stopped. Any exception is swallowed, leaving the menu checks
-        ' unchanged.
+        ' Start runs only from Stopped. Any exception shows its message, leaving the menu
+        ' checks unchanged.
         Try
             '   Start the service
             If eTServicecontrol.Status = ServiceControllerStatus.Stopped Then
@@ -151,7 +156,7 @@ Public Class eTform
                 Return
             End If
         Catch ex As Exception
-            Return
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
