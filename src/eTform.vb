@@ -65,10 +65,9 @@ Public Class eTform
             bValid = False
         End If
 
-        ' The Boolean becomes "True" or "False" and converts back, so this only tests for
-        ' non-empty text. Whitespace-only text passes, and "File does not exist." then
-        ' replaces the message set above.
-        If Trim(CStr(Not txtlocation.Text = "")) Then
+        ' Whitespace-only text passes this test, and "File does not exist." then replaces
+        ' the message set above.
+        If txtlocation.Text <> "" Then
             If (Not (File.Exists(txtlocation.Text))) Then
                 bValid = False
                 ErrorProvider1.SetError(txtlocation, "File does not exist.")
@@ -86,7 +85,7 @@ Public Class eTform
         DataFiledlg.Filter = "xml files (*.xml)|*.xml"
         ' After Cancel the box keeps what it held.
         If DataFiledlg.ShowDialog() = DialogResult.OK Then
-            txtlocation.Text = DataFiledlg.FileName.ToString()
+            txtlocation.Text = DataFiledlg.FileName
         End If
     End Sub
 
